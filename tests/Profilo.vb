@@ -3,14 +3,14 @@ Friend Module Profilo
 	Friend Cartella As String
 
 	' A MainForm made as the program makes it, in a new USERPROFILE; its INI points Indirizzo at
-	' indirizzo, or at a page with pagina in it.
-	Friend Function NuovaForm(Optional pagina As String = "", Optional indirizzo As String = Nothing) As Terremoti.MainForm
+	' indirizzo, or at an empty page.
+	Friend Function NuovaForm(Optional indirizzo As String = Nothing) As Terremoti.MainForm
 		Cartella = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
 		IO.Directory.CreateDirectory(Cartella)
 		Environment.SetEnvironmentVariable("USERPROFILE", Cartella)
 		Terremoti.Subs.Minuti = 0
 		Dim form As New Terremoti.MainForm()
-		If indirizzo Is Nothing Then indirizzo = UrlDi("pagina.txt", pagina)
+		If indirizzo Is Nothing Then indirizzo = UrlDi("pagina.txt", "")
 		Terremoti.Subs.setIniString("Parametri", "Indirizzo", indirizzo, IniFile())
 		Return form
 	End Function
@@ -28,6 +28,7 @@ Friend Module Profilo
 	Friend Function Campo(Of T)(form As Terremoti.MainForm, nome As String) As T
 		Return CType(GetType(Terremoti.MainForm).GetField(nome, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form), T)
 	End Function
+
 	' Runs the form's messages until fatto holds or the time is up.
 	Friend Sub Attendi(fatto As Func(Of Boolean), Optional ms As Integer = 5000)
 		Dim attesa = Stopwatch.StartNew()
