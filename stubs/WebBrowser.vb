@@ -31,8 +31,9 @@ Public Class HtmlDocument
 		For Each tag As Match In Regex.Matches(html, "<(\w+)([^>]*)>")
 			Dim element As New HtmlElement("", tag.Groups(2).Value)
 			If element.GetAttribute("id") = id Then
-				Dim close = Regex.Match(html.Substring(tag.Index + tag.Length), "</" & tag.Groups(1).Value & "\s*>", RegexOptions.IgnoreCase)
-				Return New HtmlElement(If(close.Success, html.Substring(tag.Index + tag.Length, close.Index), ""), tag.Groups(2).Value)
+				Dim resto = html.Substring(tag.Index + tag.Length)
+				Dim close = Regex.Match(resto, "</" & tag.Groups(1).Value & "\s*>", RegexOptions.IgnoreCase)
+				Return New HtmlElement(If(close.Success, resto.Substring(0, close.Index), ""), tag.Groups(2).Value)
 			End If
 		Next
 		Return Nothing

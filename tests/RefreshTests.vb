@@ -30,10 +30,10 @@ Public Class RefreshTests
 		Return String.Join(" / ", {"lblLuogo", "lblData", "lblOra", "lblProfondita", "lblMagnitudo"}.Select(Function(nome) form.Controls(nome).Text))
 	End Function
 
-	' The two minutes of tmrRefresh: 120 ticks.
-	Private Sub DueMinuti()
+	' The two minutes of tmrRefresh: 120 ticks, from a count of none.
+	Private Sub DueMinuti(Optional ticks As Integer = 120)
 		Terremoti.Subs.Minuti = 0
-		For tick = 1 To 120
+		For tick = 1 To ticks
 			form.TmrRefreshTick(Nothing, EventArgs.Empty)
 		Next
 	End Sub
@@ -47,10 +47,7 @@ Public Class RefreshTests
 	Public Sub ANewEventShowsAtTheTwoMinuteRefresh()
 		Dim prima = Etichette()
 		IO.File.AppendAllLines(catalogo, {Firenze})
-		Terremoti.Subs.Minuti = 0
-		For tick = 1 To 119
-			form.TmrRefreshTick(Nothing, EventArgs.Empty)
-		Next
+		DueMinuti(119)
 		Assert.Equal(prima, Etichette())
 		form.TmrRefreshTick(Nothing, EventArgs.Empty)
 		Assert.Equal("Firenze (FI) / 15/12/2026 / 20:40:00 / 8 / 4.2 (Mw)", Etichette())
