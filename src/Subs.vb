@@ -109,7 +109,12 @@ Public Module Subs
     Public Function doRefresh() As Boolean
         Dim indirizzoCompleto As String
         indirizzoCompleto = Indirizzo + "?" + Parametri
-        result = Subs.CreateDocument(indirizzoCompleto)
+        ' A network or service error keeps the last document and gives False.
+        Try
+            result = Subs.CreateDocument(indirizzoCompleto)
+        Catch
+            Return False
+        End Try
         Return True
     End Function
 

@@ -22,7 +22,7 @@ Public Class RefreshTests
 
 	Public Sub Dispose() Implements IDisposable.Dispose
 		form.Dispose()
-		servizio.Kill()
+		If Not servizio.HasExited Then servizio.Kill()
 		IO.File.Delete(catalogo)
 	End Sub
 
@@ -75,6 +75,19 @@ Public Class RefreshTests
 		IO.File.WriteAllText(catalogo, "")
 		DueMinuti()
 		Assert.Equal(prima, Etichette())
+	End Sub
+
+	<Fact>
+	Public Sub AServiceThatIsDownLeavesTheLabelsAndTheTimer()
+		Dim prima = Etichette()
+		servizio.Kill()
+		servizio.WaitForExit()
+		DueMinuti()
+		Assert.Equal(prima, Etichette())
+		Using spenta = NuovaForm(indirizzo:=Terremoti.Subs.Indirizzo)
+			spenta.Show()
+			Assert.True(Campo(Of Timer)(spenta, "tmrRefresh").Enabled)
+		End Using
 	End Sub
 
 End Class
