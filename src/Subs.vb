@@ -86,11 +86,15 @@ Public Module Subs
 
     Public Function CreateDocument(ByVal url As String) As HtmlDocument
         Dim myContent As String
-        ' WebBrowser is a Windows Forms control, so this must run on an STA thread.
-        Dim myBrowser As New WebBrowser
-        Dim myWebClient As New WebClient
-        ' Network or HTTP errors throw here and reach the caller.
-        myContent = myWebClient.DownloadString(url)
+        ' WebBrowser is a Windows Forms control, so this must run on an STA thread. The browser
+        ' of the last document is kept, and disposed once the next page has come.
+        Static myBrowser As WebBrowser
+        Using myWebClient As New WebClient
+            ' Network or HTTP errors throw here and reach the caller.
+            myContent = myWebClient.DownloadString(url)
+        End Using
+        If myBrowser IsNot Nothing Then myBrowser.Dispose()
+        myBrowser = New WebBrowser
         myBrowser.ScriptErrorsSuppressed = True
         ' Loading a blank page first gives the control a Document to write the downloaded text
         ' into.

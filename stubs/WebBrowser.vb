@@ -4,6 +4,7 @@
 Imports System.Text.RegularExpressions
 
 Public Class WebBrowser
+	Inherits ComponentModel.Component
 	Public Property ScriptErrorsSuppressed As Boolean
 	Public ReadOnly Property Document As HtmlDocument
 
