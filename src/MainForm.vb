@@ -43,8 +43,8 @@ Public Partial Class MainForm
 	
 	Sub TmrRefreshTick(sender As Object, e As EventArgs)
 		Minuti+=1
-		' The timer fires every 1000 ms, so 120 ticks make the two-minute refresh period.
-		If Minuti = 120 Then
+		' The timer fires every 1000 ms, so MAX_REFRESH ticks make the two-minute refresh period.
+		If Minuti = MAX_REFRESH Then
 			Minuti=0
 			doRefresh
 			fillData
