@@ -104,10 +104,8 @@ Public Module Subs
     End Function
 
     Public Function getElement(ByVal myDoc As HtmlDocument, ByVal elementId As String) As String
-        Dim glMagn As HtmlElement
-        glMagn = myDoc.GetElementById(elementId)
         ' The element must exist in the document.
-        Return glMagn.GetAttribute("value")
+        Return myDoc.GetElementById(elementId).GetAttribute("value")
     End Function
 
     Public Function doRefresh() As Boolean
